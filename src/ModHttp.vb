@@ -1,0 +1,169 @@
+Imports System.Net
+Imports System.IO
+Imports System.IO.Stream
+Imports System.Text
+Imports System.Windows.Forms
+Imports System.Security.Cryptography
+Imports System.Security.Cryptography.X509Certificates
+Imports System
+
+Module ModHttp
+    Public Function AcceptPelvimexCertifications(ByVal sender As Object, ByVal certification As X509Certificate, ByVal chain As X509Chain, ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
+        ' Renvoyer true pour forcer si la savasserver accepte
+        Dim bPoubelle As Boolean
+        bPoubelle = True
+        Return True
+    End Function
+
+    Private Sub SetAllowUnsafeHeaderParsing()
+        'Get the assembly that contains the internal class
+        Dim aSettingsSection As New System.Net.Configuration.SettingsSection
+        Dim aNetAssembly As System.Reflection.Assembly
+        aNetAssembly = System.Reflection.Assembly.GetAssembly(aSettingsSection.GetType())
+        'Use the assembly in order to get the internal type for the internal class
+        Dim aSettingsType As System.Type
+        aSettingsType = aNetAssembly.GetType("System.Net.Configuration.SettingsSectionInternal")
+        'Use the internal static property to get an instance of the internal settings class.
+        'If the static instance isn't created allready the property will create it for us.
+        Dim aArgs As Object()
+        Dim anInstance As Object
+        anInstance = aSettingsType.InvokeMember("Section", System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.GetProperty, Nothing, Nothing, aArgs)
+        'Locate the private bool field that tells the framework is unsafe header parsing should be allowed or not
+        Dim aUseUnsafeHeaderParsing As System.Reflection.FieldInfo
+        aUseUnsafeHeaderParsing = aSettingsType.GetField("useUnsafeHeaderParsing", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance)
+        aUseUnsafeHeaderParsing.SetValue(anInstance, True)
+    End Sub
+
+    Public Function HTTPGetFic(aSrvPath As String, ByVal aLocalPath As String, ByVal aFileName As String) As String
+        Dim ReadBuff As [Byte]() = New [Byte](16383) {}
+        Dim S As String = ""
+        aFileName = aFileName.Replace("\", "/")
+        Try
+            If aSrvPath.StartsWith("https") Then
+                ' mise en place pour https / savasserver
+                ServicePointManager.ServerCertificateValidationCallback = New System.Net.Security.RemoteCertificateValidationCallback(AddressOf AcceptPelvimexCertifications)
+            End If
+            Dim req2 As HttpWebRequest
+            Dim os As HttpWebResponse
+            req2 = CType(WebRequest.Create(aSrvPath + aFileName), HttpWebRequest)
+            If Not File.Exists("C:\Pelvimex\compta\exe\proxybypass.txt") Then
+                req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            End If
+            os = CType(req2.GetResponse(), HttpWebResponse)
+
+            Dim sr As BinaryReader = New BinaryReader(os.GetResponseStream())
+            Dim ins As Stream
+            Dim outs As Stream
+            Dim bw As BinaryWriter
+            Dim count As Integer
+            ins = File.Open(aLocalPath + aFileName.Replace("/", "\"), FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
+            bw = New BinaryWriter(ins)
+            count = 0
+            Dim cls As Integer = sr.Read(ReadBuff, 0, 16384)
+            While cls > 0
+                bw.Write(ReadBuff, 0, cls)
+                cls = sr.Read(ReadBuff, count, 16384)
+            End While
+            sr.Close()
+            bw.Close()
+        Catch Ex As Exception
+            Dim A As New MsgRao
+            A.TextMsg = "Fichier non trouvée :" + aFileName + vbCrLf + vbCrLf + Ex.Message + vbCrLf + Ex.StackTrace
+            A.AsBtAnnul = 0
+            A.AsBtNon = 0
+            A.ShowDialog()
+            A.Dispose()
+        End Try
+        Return S
+    End Function
+
+    Function HTTPGetFicRename(aSrvFile As String, ByVal aLocalFile As String) As String
+        Dim ReadBuff As [Byte]() = New [Byte](16383) {}
+        Dim S As String = ""
+        Try
+            Dim req2 As HttpWebRequest
+            Dim os As HttpWebResponse
+            req2 = CType(WebRequest.Create(aSrvFile), HttpWebRequest)
+            If Not File.Exists(".\NoProxy.txt") Then
+                req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            End If
+            os = CType(req2.GetResponse(), HttpWebResponse)
+
+            Dim sr As BinaryReader = New BinaryReader(os.GetResponseStream())
+            Dim ins As Stream
+            Dim outs As Stream
+            Dim bw As BinaryWriter
+            Dim count As Integer
+
+            ins = File.Open(aLocalFile, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
+            bw = New BinaryWriter(ins)
+            count = 0
+            Dim cls As Integer = sr.Read(ReadBuff, 0, 16384)
+            While cls > 0
+                bw.Write(ReadBuff, 0, cls)
+                cls = sr.Read(ReadBuff, count, 16384)
+            End While
+            sr.Close()
+            bw.Close()
+        Catch Ex As Exception
+            Dim A As New MsgRao
+            A.TextMsg = "Fichier non trouvée :" + aSrvFile + vbCrLf + vbCrLf + Ex.Message
+            A.AsBtAnnul = 0
+            A.AsBtNon = 0
+            A.ShowDialog()
+            A.Dispose()
+        End Try
+        Return S
+    End Function
+
+    Public Sub HTTPSetFic(ByVal aSrvPath As String, ByVal aFileName As String, ByVal BlocRtf As String)
+        aFileName = aFileName.Replace("\", "/")
+        Try
+            Dim req2 As HttpWebRequest
+            Dim os As HttpWebResponse
+            req2 = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
+            req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            req2.Method = "PUT"
+            Dim bytes As Byte() = Encoding.ASCII.GetBytes(BlocRtf)
+            req2.ContentLength = bytes.Length
+            Dim os2 As Stream = req2.GetRequestStream()
+            os2.Write(bytes, 0, bytes.Length)
+            os2.Close()
+        Catch
+            MsgBox("Ecriture du fichier impossible :" + aFileName)
+        End Try
+    End Sub
+
+    Public Sub HTTPSetFicRename(ByVal aSrcFile As String, ByVal aDestFile As String)
+        Dim BlocRtf As String = GetFic(aSrcFile)
+        Try
+            Dim req2 As HttpWebRequest
+            Dim os As HttpWebResponse
+            req2 = CType(WebRequest.Create(aDestFile), HttpWebRequest)
+            req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            req2.Method = "PUT"
+            Dim bytes As Byte() = Encoding.ASCII.GetBytes(BlocRtf)
+            req2.ContentLength = bytes.Length
+            Dim os2 As Stream = req2.GetRequestStream()
+            os2.Write(bytes, 0, bytes.Length)
+            os2.Close()
+        Catch
+            MsgBox("Ecriture du fichier impossible :" + aDestFile)
+        End Try
+    End Sub
+
+
+    Public Sub HTTPDelFic(ByVal aSrvPath As String, ByVal aFileName As String)
+        aFileName = aFileName.Replace("\", "/")
+        Try
+            Dim req2 As HttpWebRequest
+            req2 = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
+            req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            req2.Method = "DELETE"
+            Dim os As HttpWebResponse
+            os = CType(req2.GetResponse(), HttpWebResponse)
+        Catch
+            MsgBox("Suppression du fichier impossible :" + aFileName)
+        End Try
+    End Sub
+End Module
