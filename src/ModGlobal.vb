@@ -1,0 +1,3 @@
+Module ModGlobal
+    Public gRaoTermo As New FormTermo
+End Module
