@@ -129,6 +129,8 @@ Module ModHttp
             Dim os2 As Stream = req2.GetRequestStream()
             os2.Write(bytes, 0, bytes.Length)
             os2.Close()
+            os = CType(req2.GetResponse(), HttpWebResponse)
+            os.Close()
         Catch
             MsgBox("Ecriture du fichier impossible :" + aFileName)
         End Try
@@ -147,6 +149,8 @@ Module ModHttp
             Dim os2 As Stream = req2.GetRequestStream()
             os2.Write(bytes, 0, bytes.Length)
             os2.Close()
+            os = CType(req2.GetResponse(), HttpWebResponse)
+            os.Close()
         Catch
             MsgBox("Ecriture du fichier impossible :" + aDestFile)
         End Try
