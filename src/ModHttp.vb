@@ -124,7 +124,7 @@ Module ModHttp
             req2 = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
             req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
             req2.Method = "PUT"
-            Dim bytes As Byte() = Encoding.ASCII.GetBytes(BlocRtf)
+            Dim bytes As Byte() = Encoding.GetEncoding(28591).GetBytes(BlocRtf)
             req2.ContentLength = bytes.Length
             Dim os2 As Stream = req2.GetRequestStream()
             os2.Write(bytes, 0, bytes.Length)
@@ -144,7 +144,7 @@ Module ModHttp
             req2 = CType(WebRequest.Create(aDestFile), HttpWebRequest)
             req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
             req2.Method = "PUT"
-            Dim bytes As Byte() = Encoding.ASCII.GetBytes(BlocRtf)
+            Dim bytes As Byte() = Encoding.GetEncoding(28591).GetBytes(BlocRtf)
             req2.ContentLength = bytes.Length
             Dim os2 As Stream = req2.GetRequestStream()
             os2.Write(bytes, 0, bytes.Length)

@@ -9,7 +9,7 @@ Public Class TestHttp
     Const SrvSsl As String = "https://127.0.0.1:58443/"
 
     Private Shared Function Fetch(ByVal url As String) As String
-        Using wc As New WebClient With {.Proxy = Nothing}
+        Using wc As New WebClient With {.Proxy = Nothing, .Encoding = Text.Encoding.GetEncoding(28591)}
             Return wc.DownloadString(url)
         End Using
     End Function
@@ -53,16 +53,16 @@ Public Class TestHttp
 
     <Fact>
     Sub HTTPSetFicPutsTheTextAsRtf()
-        Assert.Null(DialogCloser.During(Sub() HTTPSetFic(Srv, "set\doc", "{\rtf1 set}")).Dialog)
-        Assert.Equal("{\rtf1 set}", Fetch(Srv & "set/doc.rtf"))
+        Assert.Null(DialogCloser.During(Sub() HTTPSetFic(Srv, "set\doc", "{\rtf1 été}")).Dialog)
+        Assert.Equal("{\rtf1 été}", Fetch(Srv & "set/doc.rtf"))
     End Sub
 
     <Fact>
     Sub HTTPSetFicRenamePutsTheLocalFile()
         Dim local As String = NewFolder() & "local.rtf"
-        File.WriteAllText(local, "{\rtf1 local}")
+        SetFic(local, "{\rtf1 déjà}")
         Assert.Null(DialogCloser.During(Sub() HTTPSetFicRename(local, Srv & "setrename.rtf")).Dialog)
-        Assert.Equal("{\rtf1 local}", Fetch(Srv & "setrename.rtf"))
+        Assert.Equal("{\rtf1 déjà}", Fetch(Srv & "setrename.rtf"))
     End Sub
 
     <Fact>
