@@ -166,6 +166,7 @@ Module ModHttp
             req2.Method = "DELETE"
             Dim os As HttpWebResponse
             os = CType(req2.GetResponse(), HttpWebResponse)
+            os.Close()
         Catch
             MsgBox("Suppression du fichier impossible :" + aFileName)
         End Try
