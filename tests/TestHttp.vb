@@ -55,6 +55,8 @@ Public Class TestHttp
     Sub HTTPSetFicPutsTheTextAsRtf()
         Assert.Null(DialogCloser.During(Sub() HTTPSetFic(Srv, "set\doc", "{\rtf1 été}")).Dialog)
         Assert.Equal("{\rtf1 été}", Fetch(Srv & "set/doc.rtf"))
+        ' the server refuses a document under a file: the error is shown
+        Assert.NotNull(DialogCloser.During(Sub() HTTPSetFic(Srv, "set\doc.rtf\sous", "{\rtf1}")).Dialog)
     End Sub
 
     <Fact>
@@ -63,6 +65,7 @@ Public Class TestHttp
         SetFic(local, "{\rtf1 déjà}")
         Assert.Null(DialogCloser.During(Sub() HTTPSetFicRename(local, Srv & "setrename.rtf")).Dialog)
         Assert.Equal("{\rtf1 déjà}", Fetch(Srv & "setrename.rtf"))
+        Assert.NotNull(DialogCloser.During(Sub() HTTPSetFicRename(local, Srv & "setrename.rtf/sous.rtf")).Dialog)
     End Sub
 
     <Fact>
