@@ -10,8 +10,6 @@ Imports System
 Module ModHttp
     Public Function AcceptPelvimexCertifications(ByVal sender As Object, ByVal certification As X509Certificate, ByVal chain As X509Chain, ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
         ' Renvoyer true pour forcer si la savasserver accepte
-        Dim bPoubelle As Boolean
-        bPoubelle = True
         Return True
     End Function
 
@@ -52,17 +50,14 @@ Module ModHttp
             os = CType(req2.GetResponse(), HttpWebResponse)
 
             Dim sr As BinaryReader = New BinaryReader(os.GetResponseStream())
-            Dim ins As Stream
             Dim outs As Stream
             Dim bw As BinaryWriter
-            Dim count As Integer
-            ins = File.Open(aLocalPath + aFileName.Replace("/", "\"), FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
-            bw = New BinaryWriter(ins)
-            count = 0
+            outs = File.Open(aLocalPath + aFileName.Replace("/", "\"), FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
+            bw = New BinaryWriter(outs)
             Dim cls As Integer = sr.Read(ReadBuff, 0, 16384)
             While cls > 0
                 bw.Write(ReadBuff, 0, cls)
-                cls = sr.Read(ReadBuff, count, 16384)
+                cls = sr.Read(ReadBuff, 0, 16384)
             End While
             sr.Close()
             bw.Close()
@@ -90,18 +85,15 @@ Module ModHttp
             os = CType(req2.GetResponse(), HttpWebResponse)
 
             Dim sr As BinaryReader = New BinaryReader(os.GetResponseStream())
-            Dim ins As Stream
             Dim outs As Stream
             Dim bw As BinaryWriter
-            Dim count As Integer
 
-            ins = File.Open(aLocalFile, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
-            bw = New BinaryWriter(ins)
-            count = 0
+            outs = File.Open(aLocalFile, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
+            bw = New BinaryWriter(outs)
             Dim cls As Integer = sr.Read(ReadBuff, 0, 16384)
             While cls > 0
                 bw.Write(ReadBuff, 0, cls)
-                cls = sr.Read(ReadBuff, count, 16384)
+                cls = sr.Read(ReadBuff, 0, 16384)
             End While
             sr.Close()
             bw.Close()
