@@ -41,33 +41,33 @@ Module ModHttp
                 ' mise en place pour https / savasserver
                 ServicePointManager.ServerCertificateValidationCallback = New System.Net.Security.RemoteCertificateValidationCallback(AddressOf AcceptPelvimexCertifications)
             End If
-            Dim req2 As HttpWebRequest
-            Dim os As HttpWebResponse
-            req2 = CType(WebRequest.Create(aSrvPath + aFileName), HttpWebRequest)
+            Dim req As HttpWebRequest
+            Dim resp As HttpWebResponse
+            req = CType(WebRequest.Create(aSrvPath + aFileName), HttpWebRequest)
             If Not File.Exists("C:\Pelvimex\compta\exe\proxybypass.txt") Then
-                req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+                req.Proxy = New WebProxy("http://127.0.0.1:80", True)
             End If
-            os = CType(req2.GetResponse(), HttpWebResponse)
+            resp = CType(req.GetResponse(), HttpWebResponse)
 
-            Dim sr As BinaryReader = New BinaryReader(os.GetResponseStream())
+            Dim sr As BinaryReader = New BinaryReader(resp.GetResponseStream())
             Dim outs As Stream
             Dim bw As BinaryWriter
             outs = File.Open(aLocalPath + aFileName.Replace("/", "\"), FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
             bw = New BinaryWriter(outs)
-            Dim cls As Integer = sr.Read(ReadBuff, 0, 16384)
-            While cls > 0
-                bw.Write(ReadBuff, 0, cls)
-                cls = sr.Read(ReadBuff, 0, 16384)
+            Dim nRead As Integer = sr.Read(ReadBuff, 0, 16384)
+            While nRead > 0
+                bw.Write(ReadBuff, 0, nRead)
+                nRead = sr.Read(ReadBuff, 0, 16384)
             End While
             sr.Close()
             bw.Close()
         Catch Ex As Exception
-            Dim A As New MsgRao
-            A.TextMsg = "Fichier non trouvée :" + aFileName + vbCrLf + vbCrLf + Ex.Message + vbCrLf + Ex.StackTrace
-            A.AsBtAnnul = 0
-            A.AsBtNon = 0
-            A.ShowDialog()
-            A.Dispose()
+            Dim dlg As New MsgRao
+            dlg.TextMsg = "Fichier non trouvée :" + aFileName + vbCrLf + vbCrLf + Ex.Message + vbCrLf + Ex.StackTrace
+            dlg.AsBtAnnul = 0
+            dlg.AsBtNon = 0
+            dlg.ShowDialog()
+            dlg.Dispose()
         End Try
         Return S
     End Function
@@ -76,34 +76,34 @@ Module ModHttp
         Dim ReadBuff As [Byte]() = New [Byte](16383) {}
         Dim S As String = ""
         Try
-            Dim req2 As HttpWebRequest
-            Dim os As HttpWebResponse
-            req2 = CType(WebRequest.Create(aSrvFile), HttpWebRequest)
+            Dim req As HttpWebRequest
+            Dim resp As HttpWebResponse
+            req = CType(WebRequest.Create(aSrvFile), HttpWebRequest)
             If Not File.Exists(".\NoProxy.txt") Then
-                req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
+                req.Proxy = New WebProxy("http://127.0.0.1:80", True)
             End If
-            os = CType(req2.GetResponse(), HttpWebResponse)
+            resp = CType(req.GetResponse(), HttpWebResponse)
 
-            Dim sr As BinaryReader = New BinaryReader(os.GetResponseStream())
+            Dim sr As BinaryReader = New BinaryReader(resp.GetResponseStream())
             Dim outs As Stream
             Dim bw As BinaryWriter
 
             outs = File.Open(aLocalFile, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
             bw = New BinaryWriter(outs)
-            Dim cls As Integer = sr.Read(ReadBuff, 0, 16384)
-            While cls > 0
-                bw.Write(ReadBuff, 0, cls)
-                cls = sr.Read(ReadBuff, 0, 16384)
+            Dim nRead As Integer = sr.Read(ReadBuff, 0, 16384)
+            While nRead > 0
+                bw.Write(ReadBuff, 0, nRead)
+                nRead = sr.Read(ReadBuff, 0, 16384)
             End While
             sr.Close()
             bw.Close()
         Catch Ex As Exception
-            Dim A As New MsgRao
-            A.TextMsg = "Fichier non trouvée :" + aSrvFile + vbCrLf + vbCrLf + Ex.Message
-            A.AsBtAnnul = 0
-            A.AsBtNon = 0
-            A.ShowDialog()
-            A.Dispose()
+            Dim dlg As New MsgRao
+            dlg.TextMsg = "Fichier non trouvée :" + aSrvFile + vbCrLf + vbCrLf + Ex.Message
+            dlg.AsBtAnnul = 0
+            dlg.AsBtNon = 0
+            dlg.ShowDialog()
+            dlg.Dispose()
         End Try
         Return S
     End Function
@@ -111,18 +111,18 @@ Module ModHttp
     Public Sub HTTPSetFic(ByVal aSrvPath As String, ByVal aFileName As String, ByVal BlocRtf As String)
         aFileName = aFileName.Replace("\", "/")
         Try
-            Dim req2 As HttpWebRequest
-            Dim os As HttpWebResponse
-            req2 = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
-            req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
-            req2.Method = "PUT"
+            Dim req As HttpWebRequest
+            Dim resp As HttpWebResponse
+            req = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
+            req.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            req.Method = "PUT"
             Dim bytes As Byte() = Encoding.GetEncoding(28591).GetBytes(BlocRtf)
-            req2.ContentLength = bytes.Length
-            Dim os2 As Stream = req2.GetRequestStream()
-            os2.Write(bytes, 0, bytes.Length)
-            os2.Close()
-            os = CType(req2.GetResponse(), HttpWebResponse)
-            os.Close()
+            req.ContentLength = bytes.Length
+            Dim reqStream As Stream = req.GetRequestStream()
+            reqStream.Write(bytes, 0, bytes.Length)
+            reqStream.Close()
+            resp = CType(req.GetResponse(), HttpWebResponse)
+            resp.Close()
         Catch
             MsgBox("Ecriture du fichier impossible :" + aFileName)
         End Try
@@ -131,18 +131,18 @@ Module ModHttp
     Public Sub HTTPSetFicRename(ByVal aSrcFile As String, ByVal aDestFile As String)
         Dim BlocRtf As String = GetFic(aSrcFile)
         Try
-            Dim req2 As HttpWebRequest
-            Dim os As HttpWebResponse
-            req2 = CType(WebRequest.Create(aDestFile), HttpWebRequest)
-            req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
-            req2.Method = "PUT"
+            Dim req As HttpWebRequest
+            Dim resp As HttpWebResponse
+            req = CType(WebRequest.Create(aDestFile), HttpWebRequest)
+            req.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            req.Method = "PUT"
             Dim bytes As Byte() = Encoding.GetEncoding(28591).GetBytes(BlocRtf)
-            req2.ContentLength = bytes.Length
-            Dim os2 As Stream = req2.GetRequestStream()
-            os2.Write(bytes, 0, bytes.Length)
-            os2.Close()
-            os = CType(req2.GetResponse(), HttpWebResponse)
-            os.Close()
+            req.ContentLength = bytes.Length
+            Dim reqStream As Stream = req.GetRequestStream()
+            reqStream.Write(bytes, 0, bytes.Length)
+            reqStream.Close()
+            resp = CType(req.GetResponse(), HttpWebResponse)
+            resp.Close()
         Catch
             MsgBox("Ecriture du fichier impossible :" + aDestFile)
         End Try
@@ -152,13 +152,13 @@ Module ModHttp
     Public Sub HTTPDelFic(ByVal aSrvPath As String, ByVal aFileName As String)
         aFileName = aFileName.Replace("\", "/")
         Try
-            Dim req2 As HttpWebRequest
-            req2 = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
-            req2.Proxy = New WebProxy("http://127.0.0.1:80", True)
-            req2.Method = "DELETE"
-            Dim os As HttpWebResponse
-            os = CType(req2.GetResponse(), HttpWebResponse)
-            os.Close()
+            Dim req As HttpWebRequest
+            req = CType(WebRequest.Create(aSrvPath + aFileName + ".rtf"), HttpWebRequest)
+            req.Proxy = New WebProxy("http://127.0.0.1:80", True)
+            req.Method = "DELETE"
+            Dim resp As HttpWebResponse
+            resp = CType(req.GetResponse(), HttpWebResponse)
+            resp.Close()
         Catch
             MsgBox("Suppression du fichier impossible :" + aFileName)
         End Try
