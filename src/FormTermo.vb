@@ -18,7 +18,7 @@ Public Class FormTermo
     End Sub
 
     Public Sub HideMe()
-        If Not visible Then Exit Sub
+        If Not Visible Then Exit Sub
         For i As Integer = 10 To 0 Step -1
             Me.Opacity = i / 10
             Windows.Forms.Application.DoEvents()
