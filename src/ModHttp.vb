@@ -33,7 +33,7 @@ Module ModHttp
     End Sub
 
     Public Function HTTPGetFic(aSrvPath As String, ByVal aLocalPath As String, ByVal aFileName As String) As String
-        Dim ReadBuff As [Byte]() = New [Byte](16383) {}
+        Dim ReadBuff As Byte() = New Byte(16383) {}
         Dim S As String = ""
         aFileName = aFileName.Replace("\", "/")
         Try
@@ -73,7 +73,7 @@ Module ModHttp
     End Function
 
     Function HTTPGetFicRename(aSrvFile As String, ByVal aLocalFile As String) As String
-        Dim ReadBuff As [Byte]() = New [Byte](16383) {}
+        Dim ReadBuff As Byte() = New Byte(16383) {}
         Dim S As String = ""
         Try
             Dim req As HttpWebRequest
